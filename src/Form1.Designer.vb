@@ -141,7 +141,7 @@ Partial Public Class Form1
         'Count1
         '
         Me.Count1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.Count1.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 18.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Count1.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.Count1.Location = New System.Drawing.Point(360, 32)
         Me.Count1.Name = "Count1"
         Me.Count1.Size = New System.Drawing.Size(296, 23)
@@ -248,7 +248,7 @@ Partial Public Class Form1
         'Count2
         '
         Me.Count2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.Count2.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 18.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Count2.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.Count2.Location = New System.Drawing.Point(360, 32)
         Me.Count2.Name = "Count2"
         Me.Count2.Size = New System.Drawing.Size(296, 23)
@@ -355,7 +355,7 @@ Partial Public Class Form1
         'Count3
         '
         Me.Count3.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.Count3.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 18.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Count3.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.Count3.Location = New System.Drawing.Point(360, 32)
         Me.Count3.Name = "Count3"
         Me.Count3.Size = New System.Drawing.Size(296, 23)
