@@ -36,6 +36,9 @@ Public Class Form1
 		Dim ErrCode As Short
 		Dim Cnt As Decimal
 		Dim Sts As Byte
+		' A tick already queued when the timer was stopped does nothing, so that it does not start
+		' the channel again through the button handler.
+		If Not Timer1.Enabled Then Exit Sub
 		Select Case CntMode(0)
 			Case 0
 				'ソフトゲートモード カウンタレジスタ値読込
@@ -98,6 +101,7 @@ Public Class Form1
 		Dim Cnt As Decimal
 		Dim Sts As Byte
 		' Same steps as Timer1_Elapsed, for channel index 1.
+		If Not Timer2.Enabled Then Exit Sub
 		Select Case CntMode(1)
 			Case 0
 				'ソフトゲートモード カウンタレジスタ値読込
@@ -148,6 +152,7 @@ Public Class Form1
 		Dim Cnt As Decimal
 		Dim Sts As Byte
 		' Same steps as Timer1_Elapsed, for channel index 2.
+		If Not Timer3.Enabled Then Exit Sub
 		Select Case CntMode(2)
 			Case 0
 				'ソフトゲートモード カウンタレジスタ値読込
