@@ -36,16 +36,16 @@ Public Class Form1
 		Dim ErrCode As Short
 		Dim Cnt As Decimal
 		Dim Sts As Byte
-		' A tick already queued when the timer was stopped does nothing, so that it does not start
-		' the channel again through the button handler.
+		' A tick already queued when the timer was stopped does nothing, so that it neither reports
+		' an error again nor starts the channel again through the button handler.
 		If Not Timer1.Enabled Then Exit Sub
 		Select Case CntMode(0)
 			Case 0
 				'ソフトゲートモード カウンタレジスタ値読込
 				ErrCode = Tusbs03cn3_Counter_Read(DevId, 0, CntH, CntL)
-				' Polling stops on a failed read so the same error is not reported again on every
-				' tick.
-				If ErrCode <> 0 Then ErrMes(ErrCode) : Timer1.Enabled = False : Exit Sub
+				' Polling stops on a failed read, before its message shows, so the same error is not
+				' reported again on every tick.
+				If ErrCode <> 0 Then Timer1.Enabled = False : ErrMes(ErrCode) : Exit Sub
 				' CntH and CntL are the upper and lower 16-bit halves of the count. The Decimal
 				' literal keeps the product from overflowing Integer, e.g. CntH=2, CntL=10 gives
 				' 131082.
@@ -54,19 +54,19 @@ Public Class Form1
 			Case 1
 				'定周期ロードモード レディーでｶｳﾝﾀﾚｼﾞｽﾀ値を読み込む
 				ErrCode = Tusbs03cn3_Status_Read(DevId, 0, Sts)
-				If ErrCode <> 0 Then ErrMes(ErrCode) : Timer1.Enabled = False : Exit Sub
+				If ErrCode <> 0 Then Timer1.Enabled = False : ErrMes(ErrCode) : Exit Sub
 				' A nonzero status means a new value is ready. Otherwise the display keeps the
 				' last loaded value.
 				If Sts <> 0 Then
 					ErrCode = Tusbs03cn3_Counter_Read(DevId, 0, CntH, CntL)
-					If ErrCode <> 0 Then ErrMes(ErrCode) : Timer1.Enabled = False : Exit Sub
+					If ErrCode <> 0 Then Timer1.Enabled = False : ErrMes(ErrCode) : Exit Sub
 					Cnt = CntL + CntH * 65536D
 					Count1.Text = CStr(Cnt)
 				End If
 			Case 2
 				'定周期ロガーモード FIFO内データ数読込
 				ErrCode = Tusbs03cn3_Fifo_Cnt(DevId, 0, FifType)
-				If ErrCode <> 0 Then ErrMes(ErrCode) : Timer1.Enabled = False : Exit Sub
+				If ErrCode <> 0 Then Timer1.Enabled = False : ErrMes(ErrCode) : Exit Sub
 				FifoLen1.Text = CStr(FifType)
 				' Zero means the FIFO is empty and nothing is read this tick.
 				If FifType Then
@@ -106,23 +106,23 @@ Public Class Form1
 			Case 0
 				'ソフトゲートモード カウンタレジスタ値読込
 				ErrCode = Tusbs03cn3_Counter_Read(DevId, 1, CntH, CntL)
-				If ErrCode <> 0 Then ErrMes(ErrCode) : Timer2.Enabled = False : Exit Sub
+				If ErrCode <> 0 Then Timer2.Enabled = False : ErrMes(ErrCode) : Exit Sub
 				Cnt = CntL + CntH * 65536D
 				Count2.Text = CStr(Cnt)
 			Case 1
 				'定周期ロードモード レディーでｶｳﾝﾀﾚｼﾞｽﾀ値を読み込む
 				ErrCode = Tusbs03cn3_Status_Read(DevId, 1, Sts)
-				If ErrCode <> 0 Then ErrMes(ErrCode) : Timer2.Enabled = False : Exit Sub
+				If ErrCode <> 0 Then Timer2.Enabled = False : ErrMes(ErrCode) : Exit Sub
 				If Sts <> 0 Then
 					ErrCode = Tusbs03cn3_Counter_Read(DevId, 1, CntH, CntL)
-					If ErrCode <> 0 Then ErrMes(ErrCode) : Timer2.Enabled = False : Exit Sub
+					If ErrCode <> 0 Then Timer2.Enabled = False : ErrMes(ErrCode) : Exit Sub
 					Cnt = CntL + CntH * 65536D
 					Count2.Text = CStr(Cnt)
 				End If
 			Case 2
 				'定周期ロガーモード FIFO内データ数読込
 				ErrCode = Tusbs03cn3_Fifo_Cnt(DevId, 1, FifType)
-				If ErrCode <> 0 Then ErrMes(ErrCode) : Timer2.Enabled = False : Exit Sub
+				If ErrCode <> 0 Then Timer2.Enabled = False : ErrMes(ErrCode) : Exit Sub
 				FifoLen2.Text = CStr(FifType)
 				If FifType Then
 					'FIFO内データあり、FIFOから読込
@@ -157,23 +157,23 @@ Public Class Form1
 			Case 0
 				'ソフトゲートモード カウンタレジスタ値読込
 				ErrCode = Tusbs03cn3_Counter_Read(DevId, 2, CntH, CntL)
-				If ErrCode <> 0 Then ErrMes(ErrCode) : Timer3.Enabled = False : Exit Sub
+				If ErrCode <> 0 Then Timer3.Enabled = False : ErrMes(ErrCode) : Exit Sub
 				Cnt = CntL + CntH * 65536D
 				Count3.Text = CStr(Cnt)
 			Case 1
 				'定周期ロードモード レディーでｶｳﾝﾀﾚｼﾞｽﾀ値を読み込む
 				ErrCode = Tusbs03cn3_Status_Read(DevId, 2, Sts)
-				If ErrCode <> 0 Then ErrMes(ErrCode) : Timer3.Enabled = False : Exit Sub
+				If ErrCode <> 0 Then Timer3.Enabled = False : ErrMes(ErrCode) : Exit Sub
 				If Sts <> 0 Then
 					ErrCode = Tusbs03cn3_Counter_Read(DevId, 2, CntH, CntL)
-					If ErrCode <> 0 Then ErrMes(ErrCode) : Timer3.Enabled = False : Exit Sub
+					If ErrCode <> 0 Then Timer3.Enabled = False : ErrMes(ErrCode) : Exit Sub
 					Cnt = CntL + CntH * 65536D
 					Count3.Text = CStr(Cnt)
 				End If
 			Case 2
 				'定周期ロガーモード FIFO内データ数読込
 				ErrCode = Tusbs03cn3_Fifo_Cnt(DevId, 2, FifType)
-				If ErrCode <> 0 Then ErrMes(ErrCode) : Timer3.Enabled = False : Exit Sub
+				If ErrCode <> 0 Then Timer3.Enabled = False : ErrMes(ErrCode) : Exit Sub
 				FifoLen3.Text = CStr(FifType)
 				If FifType Then
 					'FIFO内データあり、FIFOから読込

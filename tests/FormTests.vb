@@ -7,7 +7,7 @@ Public Class FormTests
 
     Private ReadOnly Messages As New List(Of String)
     Private ReadOnly Forms As New List(Of Form1)
-    Private WithEvents Watcher As New Timer With {.Interval = 20}
+    Private WithEvents Watcher As New Timer With {.Interval = 300}
 
     Public Sub New()
         Environment.SetEnvironmentVariable("TUSBSCN3_RATE", "1000000")
@@ -21,7 +21,7 @@ Public Class FormTests
         Watcher.Dispose()
     End Sub
 
-    ' Message boxes are modal: this keeps the text of each one and closes it.
+    ' Message boxes are modal: this keeps the text of each one and closes it, a while after it shows.
     Private Sub Watcher_Tick(sender As Object, e As EventArgs) Handles Watcher.Tick
         For Each box In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.Name = "MessageBoxForm").ToList
             Messages.Add(CStr(box.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)))
