@@ -72,6 +72,7 @@ Public Class Form1
 				If FifType Then
 					'FIFO内データあり、FIFOから読込
 					ErrCode = Tusbs03cn3_Fifo_Read(DevId, 0, FifType, FifoH(0), FifoL(0))
+					If ErrCode <> 0 Then Timer1.Enabled = False : ErrMes(ErrCode) : Exit Sub
 					For i = 0 To FifType - 1
 						Cnt = FifoL(i) + FifoH(i) * 65536D
 						CountLst1.Items.Add("[" + Format("0", CStr(CountLst1.Items.Count)) + "]   " + CStr(Cnt))
@@ -127,6 +128,7 @@ Public Class Form1
 				If FifType Then
 					'FIFO内データあり、FIFOから読込
 					ErrCode = Tusbs03cn3_Fifo_Read(DevId, 1, FifType, FifoH(0), FifoL(0))
+					If ErrCode <> 0 Then Timer2.Enabled = False : ErrMes(ErrCode) : Exit Sub
 					For i = 0 To FifType - 1
 						Cnt = FifoL(i) + FifoH(i) * 65536D
 						CountLst2.Items.Add("[" + Format("0", CStr(CountLst2.Items.Count)) + "]   " + CStr(Cnt))
@@ -178,6 +180,7 @@ Public Class Form1
 				If FifType Then
 					'FIFO内データあり、FIFOから読込
 					ErrCode = Tusbs03cn3_Fifo_Read(DevId, 2, FifType, FifoH(0), FifoL(0))
+					If ErrCode <> 0 Then Timer3.Enabled = False : ErrMes(ErrCode) : Exit Sub
 					For i = 0 To FifType - 1
 						Cnt = FifoL(i) + FifoH(i) * 65536D
 						CountLst3.Items.Add("[" + Format("0", CStr(CountLst3.Items.Count)) + "]   " + CStr(Cnt))
@@ -207,6 +210,7 @@ Public Class Form1
 	' スタートボタン1クリック処理
 	Private Sub CmdStart1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdStart1.Click
 		Dim ErrCode As Short
+		Dim Cycle As Integer
 		' The button text is the only record of whether the channel is counting. This handler and
 		' Form1_Closed both test it.
 		If CmdStart1.Text = "CntStart" Then
@@ -221,7 +225,9 @@ Public Class Form1
 			End If
 			If CntMode(0) <> 0 Then
 				'ソフトゲイトモード以外ならカウント周期を設定する
-				ErrCode = Tusbs03cn3_Cycle_Set(DevId, 0, CInt(Cycle1.Text))
+				' A cycle that is not a whole number gets the same parameter error as one the device refuses.
+				If Not Integer.TryParse(Cycle1.Text, Cycle) Then ErrMes(8) : Exit Sub
+				ErrCode = Tusbs03cn3_Cycle_Set(DevId, 0, Cycle)
 				' On error the timer stays off and the controls stay enabled, so the user can
 				' correct the input and retry.
 				If ErrCode Then ErrMes(ErrCode) : Exit Sub
@@ -252,6 +258,7 @@ Public Class Form1
 	' スタートボタン2クリック処理
 	Private Sub CmdStart2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdStart2.Click
 		Dim ErrCode As Short
+		Dim Cycle As Integer
 		If CmdStart2.Text = "CntStart" Then
 			'ボタンの文字列が"CntStart"時の処理（カウントスタート 周期設定有）
 			If Mode2_1.Checked = True Then	'モード１選択ならソフトゲートモードに設定
@@ -264,7 +271,8 @@ Public Class Form1
 			End If
 			If CntMode(1) <> 0 Then
 				'ソフトゲイトモード以外ならカウント周期を設定する
-				ErrCode = Tusbs03cn3_Cycle_Set(DevId, 1, CInt(Cycle2.Text))
+				If Not Integer.TryParse(Cycle2.Text, Cycle) Then ErrMes(8) : Exit Sub
+				ErrCode = Tusbs03cn3_Cycle_Set(DevId, 1, Cycle)
 				If ErrCode Then ErrMes(ErrCode) : Exit Sub
 			End If
 			'カウントスタート
@@ -291,6 +299,7 @@ Public Class Form1
 	' スタートボタン3クリック処理
 	Private Sub CmdStart3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdStart3.Click
 		Dim ErrCode As Short
+		Dim Cycle As Integer
 		If CmdStart3.Text = "CntStart" Then
 			'ボタンの文字列が"CntStart"時の処理（カウントスタート 周期設定有）
 			If Mode3_1.Checked = True Then	'モード１選択ならソフトゲートモードに設定
@@ -303,7 +312,8 @@ Public Class Form1
 			End If
 			If CntMode(2) <> 0 Then
 				'ソフトゲイトモード以外ならカウント周期を設定する
-				ErrCode = Tusbs03cn3_Cycle_Set(DevId, 2, CInt(Cycle3.Text))
+				If Not Integer.TryParse(Cycle3.Text, Cycle) Then ErrMes(8) : Exit Sub
+				ErrCode = Tusbs03cn3_Cycle_Set(DevId, 2, Cycle)
 				If ErrCode Then ErrMes(ErrCode) : Exit Sub
 			End If
 			'カウントスタート

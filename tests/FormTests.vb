@@ -134,15 +134,18 @@ Public Class FormTests
     End Sub
 
     <Fact>
-    Public Sub CycleOutOfRangeLeavesChannelIdle()
+    Public Sub CycleOutOfRangeOrEmptyLeavesChannelIdle()
         Dim f = Open()
-        Find(Of RadioButton)(f, "Mode2_2").Checked = True
-        Find(Of TextBox)(f, "Cycle2").Text = "0"
-        Click(f, "CmdStart2")
-        Assert.True(Pump(1000, Function() Messages.Any))
-        Assert.Equal({"パラメータエラーです"}, Messages)
-        Assert.Equal("CntStart", Find(Of Button)(f, "CmdStart2").Text)
-        Assert.Equal({True, True, True, True}, Enabled(f, 2))
+        For Each c In {(2, "0"), (1, ""), (2, ""), (3, "")}
+            Messages.Clear()
+            Find(Of RadioButton)(f, $"Mode{c.Item1}_2").Checked = True
+            Find(Of TextBox)(f, $"Cycle{c.Item1}").Text = c.Item2
+            Click(f, $"CmdStart{c.Item1}")
+            Assert.True(Pump(1000, Function() Messages.Any))
+            Assert.Equal({"パラメータエラーです"}, Messages)
+            Assert.Equal("CntStart", Find(Of Button)(f, $"CmdStart{c.Item1}").Text)
+            Assert.Equal({True, True, True, True}, Enabled(f, c.Item1))
+        Next
     End Sub
 
     <Fact>
