@@ -20,7 +20,7 @@ Public Class Form1
 	''' </summary>
 	Dim CntMode(2) As Byte		'カウントＩＣ０の動作モード
 	''' <summary>
-	''' Each array has 513 elements, indices 0 to 512. The read loop takes FifType entries starting
+	''' Each array has 513 elements, indices 0 to 512. The read loop takes FifoCnt entries starting
 	''' at element 0.
 	''' </summary>
 	Dim FifoH(512), FifoL(512) As Integer	'FIFO内データ
@@ -32,7 +32,7 @@ Public Class Form1
 		' update the controls directly.
 		Dim i As Integer
 		Dim CntH, CntL As Integer
-		Dim FifType As Short
+		Dim FifoCnt As Short
 		Dim ErrCode As Short
 		Dim Cnt As Decimal
 		Dim Sts As Byte
@@ -65,15 +65,15 @@ Public Class Form1
 				End If
 			Case 2
 				'定周期ロガーモード FIFO内データ数読込
-				ErrCode = Tusbs03cn3_Fifo_Cnt(DevId, 0, FifType)
+				ErrCode = Tusbs03cn3_Fifo_Cnt(DevId, 0, FifoCnt)
 				If ErrCode <> 0 Then Timer1.Enabled = False : ErrMes(ErrCode) : Exit Sub
-				FifoLen1.Text = CStr(FifType)
+				FifoLen1.Text = CStr(FifoCnt)
 				' Zero means the FIFO is empty and nothing is read this tick.
-				If FifType Then
+				If FifoCnt Then
 					'FIFO内データあり、FIFOから読込
-					ErrCode = Tusbs03cn3_Fifo_Read(DevId, 0, FifType, FifoH(0), FifoL(0))
+					ErrCode = Tusbs03cn3_Fifo_Read(DevId, 0, FifoCnt, FifoH(0), FifoL(0))
 					If ErrCode <> 0 Then Timer1.Enabled = False : ErrMes(ErrCode) : Exit Sub
-					For i = 0 To FifType - 1
+					For i = 0 To FifoCnt - 1
 						Cnt = FifoL(i) + FifoH(i) * 65536D
 						CountLst1.Items.Add("[" + Format("0", CStr(CountLst1.Items.Count)) + "]   " + CStr(Cnt))
 						' A channel's list is capped at 32767 entries. While counting, the button
@@ -97,7 +97,7 @@ Public Class Form1
 	Private Sub Timer2_Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs) Handles Timer2.Elapsed
 		Dim i As Integer
 		Dim CntH, CntL As Integer
-		Dim FifType As Short
+		Dim FifoCnt As Short
 		Dim ErrCode As Short
 		Dim Cnt As Decimal
 		Dim Sts As Byte
@@ -122,14 +122,14 @@ Public Class Form1
 				End If
 			Case 2
 				'定周期ロガーモード FIFO内データ数読込
-				ErrCode = Tusbs03cn3_Fifo_Cnt(DevId, 1, FifType)
+				ErrCode = Tusbs03cn3_Fifo_Cnt(DevId, 1, FifoCnt)
 				If ErrCode <> 0 Then Timer2.Enabled = False : ErrMes(ErrCode) : Exit Sub
-				FifoLen2.Text = CStr(FifType)
-				If FifType Then
+				FifoLen2.Text = CStr(FifoCnt)
+				If FifoCnt Then
 					'FIFO内データあり、FIFOから読込
-					ErrCode = Tusbs03cn3_Fifo_Read(DevId, 1, FifType, FifoH(0), FifoL(0))
+					ErrCode = Tusbs03cn3_Fifo_Read(DevId, 1, FifoCnt, FifoH(0), FifoL(0))
 					If ErrCode <> 0 Then Timer2.Enabled = False : ErrMes(ErrCode) : Exit Sub
-					For i = 0 To FifType - 1
+					For i = 0 To FifoCnt - 1
 						Cnt = FifoL(i) + FifoH(i) * 65536D
 						CountLst2.Items.Add("[" + Format("0", CStr(CountLst2.Items.Count)) + "]   " + CStr(Cnt))
 						If CountLst2.Items.Count >= 32767 Then
@@ -149,7 +149,7 @@ Public Class Form1
 	Private Sub Timer3_Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs) Handles Timer3.Elapsed
 		Dim i As Integer
 		Dim CntH, CntL As Integer
-		Dim FifType As Short
+		Dim FifoCnt As Short
 		Dim ErrCode As Short
 		Dim Cnt As Decimal
 		Dim Sts As Byte
@@ -174,14 +174,14 @@ Public Class Form1
 				End If
 			Case 2
 				'定周期ロガーモード FIFO内データ数読込
-				ErrCode = Tusbs03cn3_Fifo_Cnt(DevId, 2, FifType)
+				ErrCode = Tusbs03cn3_Fifo_Cnt(DevId, 2, FifoCnt)
 				If ErrCode <> 0 Then Timer3.Enabled = False : ErrMes(ErrCode) : Exit Sub
-				FifoLen3.Text = CStr(FifType)
-				If FifType Then
+				FifoLen3.Text = CStr(FifoCnt)
+				If FifoCnt Then
 					'FIFO内データあり、FIFOから読込
-					ErrCode = Tusbs03cn3_Fifo_Read(DevId, 2, FifType, FifoH(0), FifoL(0))
+					ErrCode = Tusbs03cn3_Fifo_Read(DevId, 2, FifoCnt, FifoH(0), FifoL(0))
 					If ErrCode <> 0 Then Timer3.Enabled = False : ErrMes(ErrCode) : Exit Sub
-					For i = 0 To FifType - 1
+					For i = 0 To FifoCnt - 1
 						Cnt = FifoL(i) + FifoH(i) * 65536D
 						CountLst3.Items.Add("[" + Format("0", CStr(CountLst3.Items.Count)) + "]   " + CStr(Cnt))
 						If CountLst3.Items.Count >= 32767 Then
