@@ -75,7 +75,7 @@ Public Class Form1
 					If ErrCode <> 0 Then Timer1.Enabled = False : ErrMes(ErrCode) : Exit Sub
 					For i = 0 To FifoCnt - 1
 						Cnt = FifoL(i) + FifoH(i) * 65536D
-						CountLst1.Items.Add("[" + Format("0", CStr(CountLst1.Items.Count)) + "]   " + CStr(Cnt))
+						CountLst1.Items.Add("[" + Format(CountLst1.Items.Count, "0") + "]   " + CStr(Cnt))
 						' A channel's list is capped at 32767 entries. While counting, the button
 						' text is "CntStop", so calling the click handler stops the channel and
 						' its timer.
@@ -131,7 +131,7 @@ Public Class Form1
 					If ErrCode <> 0 Then Timer2.Enabled = False : ErrMes(ErrCode) : Exit Sub
 					For i = 0 To FifoCnt - 1
 						Cnt = FifoL(i) + FifoH(i) * 65536D
-						CountLst2.Items.Add("[" + Format("0", CStr(CountLst2.Items.Count)) + "]   " + CStr(Cnt))
+						CountLst2.Items.Add("[" + Format(CountLst2.Items.Count, "0") + "]   " + CStr(Cnt))
 						If CountLst2.Items.Count >= 32767 Then
 							CmdStart2_Click(CmdStart2, New System.EventArgs)
 							MsgBox("取り込み数が上限(32767個)になりました")
@@ -183,7 +183,7 @@ Public Class Form1
 					If ErrCode <> 0 Then Timer3.Enabled = False : ErrMes(ErrCode) : Exit Sub
 					For i = 0 To FifoCnt - 1
 						Cnt = FifoL(i) + FifoH(i) * 65536D
-						CountLst3.Items.Add("[" + Format("0", CStr(CountLst3.Items.Count)) + "]   " + CStr(Cnt))
+						CountLst3.Items.Add("[" + Format(CountLst3.Items.Count, "0") + "]   " + CStr(Cnt))
 						If CountLst3.Items.Count >= 32767 Then
 							CmdStart3_Click(CmdStart3, New System.EventArgs)
 							MsgBox("取り込み数が上限(32767個)になりました")
